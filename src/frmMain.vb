@@ -69,14 +69,14 @@ Public Class frmMain
 
     Private Function GetLanguagePath() As String
         Dim lngPath As String = GetSetting("LanguageFile", "")
-        ' A saved language is used only while its file still exists under languages\. Otherwise
+        ' A saved language is used only while its file still exists under languages. Otherwise
         ' the culture's three-letter name is tried, then eng.gxt. An empty result means no file is
         ' read at load.
-        If (Not lngPath = "") And File.Exists("languages\" & lngPath) Then Return lngPath
+        If (Not lngPath = "") And File.Exists(IO.Path.Combine("languages", lngPath)) Then Return lngPath
 
-        If File.Exists("languages\" & Globalization.CultureInfo.CurrentCulture.ThreeLetterISOLanguageName & ".gxt") Then
+        If File.Exists(IO.Path.Combine("languages", Globalization.CultureInfo.CurrentCulture.ThreeLetterISOLanguageName & ".gxt")) Then
             Return Globalization.CultureInfo.CurrentCulture.ThreeLetterISOLanguageName & ".gxt"
-        ElseIf File.Exists("languages\eng.gxt") Then
+        ElseIf File.Exists(IO.Path.Combine("languages", "eng.gxt")) Then
             Return "eng.gxt"
         Else : Return ""
         End If
@@ -85,7 +85,7 @@ Public Class frmMain
     Private Sub GetAvailableLanguages()
         ' Hotkeys.ini and the language files use relative paths, so all of them resolve against
         ' the working directory.
-        Dim files As String() = Directory.GetFiles(Environment.CurrentDirectory & "\languages\", "*.gxt")
+        Dim files As String() = Directory.GetFiles(IO.Path.Combine(Environment.CurrentDirectory, "languages"), "*.gxt")
         Dim line As String
         Dim lng As Language
         Dim item As ToolStripItem
@@ -99,9 +99,9 @@ Public Class frmMain
                     line = reader.ReadLine()
 
                     If line.StartsWith("LanguageName=") Then
-                        ' Only the file name is kept, because ReadLanguage prepends "languages\"
+                        ' Only the file name is kept, because ReadLanguage looks it up under "languages"
                         ' itself.
-                        lng.LanguageFilePath = filePath.Substring(filePath.LastIndexOf("\") + 1)
+                        lng.LanguageFilePath = IO.Path.GetFileName(filePath)
                         lng.LanguageName = line.Substring(line.IndexOf("=") + 1)
 
                         item = LanguageToolStripMenuItem.DropDownItems.Add(lng.LanguageName)
@@ -133,7 +133,7 @@ Public Class frmMain
     ''' </summary>
     Private Function ReadLanguage(ByVal filepath As String)
         Try
-            Dim reader As StreamReader = New StreamReader("languages\" & filepath, System.Text.Encoding.Default)
+            Dim reader As StreamReader = New StreamReader(IO.Path.Combine("languages", filepath), System.Text.Encoding.Default)
             Dim line As String
 
             ' Clear both tables so switching languages does not hit duplicate keys.

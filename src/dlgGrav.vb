@@ -1,0 +1,3 @@
+Public Class dlgGrav
+
+End Class
