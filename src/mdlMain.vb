@@ -69,9 +69,9 @@ Public Module mdlMain
         Return defaultText
     End Function
 
-    Public Function ShowMsgBox(ByVal key As String, ByVal defaultText As String, ByVal style As MsgBoxStyle) As MsgBoxResult
-        Return MsgBox(GetMsg(key, defaultText), style)
-    End Function
+    Public Sub ShowMsgBox(ByVal key As String, ByVal defaultText As String, ByVal style As MsgBoxStyle)
+        MsgBox(GetMsg(key, defaultText), style)
+    End Sub
 
     Public Function GetSetting(ByVal key As String, ByVal defaultValue As String) As String
         Return Interaction.GetSetting("SA Gravity Tweak", "Settings", key, defaultValue)
