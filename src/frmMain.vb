@@ -386,7 +386,7 @@ Public Class frmMain
 
     Private Sub ReadmeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadmeToolStripMenuItem.Click
         ' Try to open the most suitable readme file:
-        Dim readmeFilename As String = "readme_" + LanguageFile.Substring(0, 3) + ".txt"
+        Dim readmeFilename As String = "readme_" + Strings.Left(LanguageFile, 3) + ".txt"
         If File.Exists(readmeFilename) Then
             System.Diagnostics.Process.Start(readmeFilename)
 

@@ -73,8 +73,14 @@ Public Class StartTests
     Public Sub ReadmeWithoutAReadmeFileSaysItCannotBeFound()
         Ui.Run(
             Sub()
+                Dim notFound As String = "The readme file (readme_eng.txt) cannot be found!"
                 Ui.Start().ReadmeToolStripMenuItem.PerformClick()
-                Assert.Equal({"The readme file (readme_eng.txt) cannot be found!"}, Messages)
+                Assert.Equal({notFound}, Messages)
+
+                ' With no language file at all, no language is chosen, and Readme still answers.
+                File.Delete("languages/eng.gxt")
+                Ui.Start().ReadmeToolStripMenuItem.PerformClick()
+                Assert.Equal({notFound, notFound}, Messages)
             End Sub)
     End Sub
 
