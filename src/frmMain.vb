@@ -133,30 +133,29 @@ Public Class frmMain
     ''' </summary>
     Private Function ReadLanguage(ByVal filepath As String)
         Try
-            Dim reader As StreamReader = New StreamReader(IO.Path.Combine("languages", filepath), System.Text.Encoding.Default)
-            Dim line As String
+            Using reader As StreamReader = New StreamReader(IO.Path.Combine("languages", filepath), System.Text.Encoding.Default)
+                Dim line As String
 
-            ' Clear both tables so switching languages does not hit duplicate keys.
-            Texts.Clear()
-            MessageBoxes.Clear()
+                ' Clear both tables so switching languages does not hit duplicate keys.
+                Texts.Clear()
+                MessageBoxes.Clear()
 
-            While Not reader.EndOfStream
-                line = reader.ReadLine()
+                While Not reader.EndOfStream
+                    line = reader.ReadLine()
 
-                'Ignore comments and empty lines
-                If (Not line.StartsWith("#")) And (Not line = "") Then
-                    If line.StartsWith("Msg") Then
-                        ' Keys starting with "Msg" go to MessageBoxes and all others go to Texts.
-                        ' A duplicate key, or a line without "=", throws and lands in the Catch,
-                        ' so the language counts as failed.
-                        MessageBoxes.Add(line.Substring(0, line.IndexOf("=")), line.Substring(line.IndexOf("=") + 1))
-                    Else
-                        Texts.Add(line.Substring(0, line.IndexOf("=")), line.Substring(line.IndexOf("=") + 1))
+                    'Ignore comments and empty lines
+                    If (Not line.StartsWith("#")) And (Not line = "") Then
+                        If line.StartsWith("Msg") Then
+                            ' Keys starting with "Msg" go to MessageBoxes and all others go to Texts.
+                            ' A duplicate key, or a line without "=", throws and lands in the Catch,
+                            ' so the language counts as failed.
+                            MessageBoxes.Add(line.Substring(0, line.IndexOf("=")), line.Substring(line.IndexOf("=") + 1))
+                        Else
+                            Texts.Add(line.Substring(0, line.IndexOf("=")), line.Substring(line.IndexOf("=") + 1))
+                        End If
                     End If
-                End If
-            End While
-
-            reader.Close()
+                End While
+            End Using
 
             ' Translate the application form's controls:
             With Me
