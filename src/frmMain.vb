@@ -312,7 +312,10 @@ Public Class frmMain
 
     Private Sub LanguageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Tag holds the bare file name that was set when the menu entry was built.
-        If ReadLanguage(sender.Tag) Then SaveSetting("LanguageFile", sender.Tag)
+        If ReadLanguage(sender.Tag) Then
+            LanguageFile = sender.Tag
+            SaveSetting("LanguageFile", sender.Tag)
+        End If
     End Sub
 
     Private Sub StartSanAndreasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartSanAndreasToolStripMenuItem.Click
