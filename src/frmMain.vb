@@ -20,7 +20,7 @@ Public Class frmMain
         Try
             ' This must run first, because it creates the hashtables that ReadLanguage clears and
             ' fills.
-            InitializeTingz()
+            InitializeThings()
             ' The language is loaded before the admin check so the not-admin message can already
             ' be translated.
             LanguageFile = GetLanguagePath()
@@ -43,7 +43,7 @@ Public Class frmMain
         End Try
     End Sub
 
-    Private Sub InitializeTingz()
+    Private Sub InitializeThings()
         Dim principal As WindowsPrincipal = New WindowsPrincipal(WindowsIdentity.GetCurrent)
         IsAdmin = principal.IsInRole(WindowsBuiltInRole.Administrator)
 
